@@ -9,7 +9,7 @@ Imports System.Reflection
 ''' workbook.
 ''' </summary>
 Public Class Form1
-    Dim connectionString As String = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+    Dim connectionString As String = ConfigurationManager.ConnectionStrings("research").ConnectionString
     Dim Queryy As String
     Dim Queryy1 As String
     Dim Queryy2 As String
@@ -244,7 +244,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
         Using con = New SqlConnection(connectionString)
             Using com = con.CreateCommand
                 ' Lists every distinct Transaction_Type in merged_data_table, not only those in a

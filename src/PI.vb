@@ -27,7 +27,7 @@ Public Class PI
 
         ' Every query on this form opens its own connection from this string, so it has to be set
         ' before any other handler runs.
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
 
         Using con As New SqlConnection(connectionString)
             Using cmd As SqlCommand = con.CreateCommand()

@@ -32,7 +32,7 @@ Public Class View_Department_Amount
     Private Sub View_Department_Amount_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Every query handler reads this, so none of them can open a connection before the form
         ' has loaded.
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
 
     End Sub
     ''' <summary>

@@ -19,7 +19,7 @@ Public Class View_department_total
     Dim raXL As Microsoft.Office.Interop.Excel.Range
     Private Sub View_department_total_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' create sql connnections
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
 
         DataGridView1.AutoResizeColumns()
 

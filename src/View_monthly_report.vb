@@ -24,7 +24,7 @@ Public Class View_monthly_report
 
     Private Sub View_monthly_report_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=<password>"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
 
 
         Using myConnection As New SqlConnection(connectionString)

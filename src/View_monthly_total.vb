@@ -120,7 +120,7 @@ Public Class View_monthly_total
     ''' the total over all rows, and lists each department once, in name order.
     ''' </summary>
     Private Sub View_monthly_total_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;User ID=report_user;Password=YOUR_PASSWORD"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
         Using con As New SqlConnection(connectionString)
             Dim cmd As New SqlCommand("select CONVERT(varchar, CAST(SUM(Current_Action_Amount) AS money), 1) from CleanDataView", con)
             Try

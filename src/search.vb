@@ -18,8 +18,7 @@ Public Class search
     ''' sets is also used by every search, so a search can only run after this handler.
     ''' </summary>
     Private Sub search_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        connectionString = "Data Source=203.0.113.10;Initial Catalog=research;" &
-                                           "User ID=research_user;Password=YOUR_PASSWORD"
+        connectionString = ConfigurationManager.ConnectionStrings("research").ConnectionString
 
         Dim connection As New SqlConnection(connectionString)
         connection.Open()
