@@ -81,7 +81,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim slotSize = If(horizontal, area.Height, area.Width) / CSng(slots)
             Dim barSize = slotSize * 0.8F / shown.Count
             For i = 0 To slots - 1
-                Dim label = shown.Select(Function(s) If(i < s.Points.Count, s.Points(i).AxisLabel, "")).FirstOrDefault(Function(t) t <> "")
+                Dim slot = i
+                Dim label = shown.Select(Function(s) If(slot < s.Points.Count, s.Points(slot).AxisLabel, "")).FirstOrDefault(Function(t) t <> "")
                 For k = 0 To shown.Count - 1
                     If i >= shown(k).Points.Count Then Continue For
                     Dim value = CSng(Math.Max(shown(k).Points(i).YValues(0), 0) / top)

@@ -2,6 +2,7 @@
 ' program sends and SQLite does not take, rewritten before a statement runs.
 Imports System.Collections.Generic
 Imports System.Globalization
+Imports System.Linq
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -70,14 +71,13 @@ Public Class Database
             End Using
         End SyncLock
         For i = 0 To result.Columns.Count - 1
-            For Each row In result.Rows
-                If TypeOf row(i) Is DBNull Then Continue For
-                result.Columns(i).Type = TypeOfValue(row(i))
-                If result.Columns(i).Type = ColumnType.Int AndAlso result.Rows.Exists(Function(r) TypeOf r(i) Is Long AndAlso (CLng(r(i)) > Integer.MaxValue OrElse CLng(r(i)) < Integer.MinValue)) Then
-                    result.Columns(i).Type = ColumnType.BigInt
-                End If
-                Exit For
-            Next
+            Dim index = i
+            Dim values = result.Rows.Select(Function(r) r(index)).Where(Function(v) Not TypeOf v Is DBNull).ToList()
+            If values.Count = 0 Then Continue For
+            result.Columns(i).Type = TypeOfValue(values(0))
+            If result.Columns(i).Type = ColumnType.Int AndAlso values.Exists(Function(v) Convert.ToInt64(v) > Integer.MaxValue OrElse Convert.ToInt64(v) < Integer.MinValue) Then
+                result.Columns(i).Type = ColumnType.BigInt
+            End If
         Next
         Return result
     End Function

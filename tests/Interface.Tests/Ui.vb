@@ -139,8 +139,29 @@ Public NotInheritable Class Ui
         Return File.ReadAllText(Directory.GetFiles(folder).Single()).TrimEnd(ChrW(10)).Split(ChrW(10))
     End Function
 
-    ''' <summary>The grid's cells as text, row by row, joined by "|".</summary>
+    ''' <summary>The items of a list, as text.</summary>
+    Public Shared Function Items(list As ListControl) As String()
+        Dim all = If(TypeOf list Is ListBox, CType(list, ListBox).Items.Cast(Of Object)(), CType(list, ComboBox).Items.Cast(Of Object)())
+        Return all.Select(Function(item) list.GetItemText(item)).ToArray()
+    End Function
+
+    ''' <summary>Checks the named items of a checked list, the others unchecked.</summary>
+    Public Shared Sub Check(list As CheckedListBox, ParamArray names As String())
+        For i = 0 To list.Items.Count - 1
+            list.SetItemChecked(i, names.Contains(list.Items(i).ToString()))
+        Next
+    End Sub
+
+    ''' <summary>Checks, then unchecks a Select all box, and asserts that its list follows.</summary>
+    Public Shared Sub AssertSelectsAll(box As CheckBox, list As CheckedListBox)
+        box.Checked = True
+        Assert.Equal(list.Items.Count, list.CheckedItems.Count)
+        box.Checked = False
+        Assert.Empty(list.CheckedItems)
+    End Sub
+
+    ''' <summary>The grid's cells as text, row by row (the new-row line left out), joined by "|".</summary>
     Public Shared Function Cells(grid As DataGridView) As String()
-        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value, Globalization.CultureInfo.InvariantCulture)))).ToArray()
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value, Globalization.CultureInfo.InvariantCulture)))).ToArray()
     End Function
 End Class
