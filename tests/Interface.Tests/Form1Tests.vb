@@ -104,10 +104,17 @@ Public Class Form1Tests
                        Assert.StartsWith("select [Sponsor_Award_Number],[Current_Action_Amount],", Ui.Messages.Single())
                        Assert.Equal([case].Item3, Ui.Cells(screen.DataGridView1))
                    Next
+                   ' FY14: Patel's exception row counts, as its department is the row's own; Garcia's does not.
+                   screen.RadioButton5.PerformClick()
+                   ChooseAllOfFy15(screen, "Sponsor_Award_Number", "Current_Action_Amount", "Department")
+                   screen.DateTimePicker1.Value = #7/1/2013#
+                   screen.DateTimePicker2.Value = #6/30/2014#
+                   screen.Button1.PerformClick()
+                   Assert.Equal({"AW-1004|980.60|Pediatrics"}, Ui.Cells(screen.DataGridView1))
                    screen.CheckBox4.Checked = True
                    screen.Button1.PerformClick()
                    Assert.Equal(37, screen.DataGridView1.ColumnCount)
-                   Assert.Equal(2, Ui.Cells(screen.DataGridView1).Length)
+                   Assert.Single(Ui.Cells(screen.DataGridView1))
                End Sub)
     End Sub
 
