@@ -171,12 +171,15 @@ Public Class View_monthly_report
     End Sub
 
     ''' <summary>
-    ''' Draws all three years on one chart. Points are appended, not replaced, so each click adds
-    ''' another set of points to every series.
+    ''' Draws all three years on one chart. The points of an earlier click are cleared first, so a
+    ''' repeated click redraws the same bars.
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Chart1.Visible = True
         Button5.Visible = True
+        For Each series In Chart1.Series
+            series.Points.Clear()
+        Next
 
         Dim sum As Integer = 0
         With DataGridView1

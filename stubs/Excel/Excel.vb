@@ -26,7 +26,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Do
                     name = Path.Combine(folder, "workbook-" & DateTime.Now.ToString("yyyyMMdd-HHmmss-fffffff") & ".tsv")
                 Loop While File.Exists(name)
-                File.WriteAllText(name, book.ActiveSheet.ToText(), Encoding.UTF8)
+                File.WriteAllText(name, book.ActiveSheet.ToText(), New UTF8Encoding(False))
             Next
             Workbooks.Items.Clear()
         End Sub

@@ -101,6 +101,7 @@ Public Class ChartTests
         Ui.Run(Sub()
                    Dim screen = OpenMonthly()
                    screen.Button4.PerformClick()
+                   screen.Button4.PerformClick()
                    Assert.Equal({"Jul|1500.25", "Nov|250.5", "Dec|1800.8", "Jan|3200.75", "May|5000.1"}, Points(screen.Chart1.Series("FY15")))
                    Assert.Equal({"|4100.4", "|2100.3", "|750.35"}, Points(screen.Chart1.Series("FY16")))
                    Assert.Equal({"|1200.45", "|980.6"}, Points(screen.Chart1.Series("FY14")))
