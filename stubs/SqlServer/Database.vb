@@ -94,7 +94,7 @@ Public Class Database
     ''' Rewrites [db.]INFORMATION_SCHEMA.COLUMNS, CONVERT, DATENAME, DATEPART, CAST(... AS DATETIME)
     ''' and + between strings into what SQLite takes. Text in quotes and brackets stays as it is.
     ''' </summary>
-    Public Shared Function Rewrite(sql As String) As String
+    Private Shared Function Rewrite(sql As String) As String
         sql = Regex.Replace(sql, "\b(\w+\.)?INFORMATION_SCHEMA\.COLUMNS\b",
             "(select m.name as TABLE_NAME, p.name as COLUMN_NAME, p.cid + 1 as ORDINAL_POSITION from sqlite_master m join pragma_table_info(m.name) p where m.type in ('table', 'view'))",
             RegexOptions.IgnoreCase)

@@ -41,7 +41,9 @@ Public Module Program
                     Select Case type
                         Case &H12 : answer.PreLogin()
                         Case &H10 : answer.LoginAck()
-                        Case &H1 : Run(answer, Encoding.Unicode.GetString(message, AllHeadersLength(message), message.Length - AllHeadersLength(message)), New Dictionary(Of String, Object), False)
+                        Case &H1
+                            Dim textStart = AllHeadersLength(message)
+                            Run(answer, Encoding.Unicode.GetString(message, textStart, message.Length - textStart), New Dictionary(Of String, Object), False)
                         Case &H3 : RunRpc(answer, message)
                         Case Else : answer.Done(&H20, 0, 0)
                     End Select
@@ -124,7 +126,7 @@ Public Module Program
         Run(answer, CStr(values(0)), parameters, True)
     End Sub
 
-    ''' <summary>Reads one parameter's TYPE_INFO and value (MS-TDS 2.2.5.4 and 2.2.5.5).</summary>
+    ''' <summary>Reads one parameter's TYPE_INFO and value (MS-TDS 2.2.5.4 and 2.2.5.5): the program sends text only.</summary>
     Private Function ReadParameterValue(reader As BinaryReader) As Object
         Dim type = reader.ReadByte()
         Select Case type
@@ -147,46 +149,6 @@ Public Module Program
                 If length = -1 Then Return DBNull.Value
                 Dim data = reader.ReadBytes(length)
                 Return If(type = &H63, Encoding.Unicode.GetString(data), Encoding.Default.GetString(data))
-            Case &H26 ' intn
-                reader.ReadByte()
-                Select Case reader.ReadByte()
-                    Case 0 : Return DBNull.Value
-                    Case 1 : Return CLng(reader.ReadByte())
-                    Case 2 : Return CLng(reader.ReadInt16())
-                    Case 4 : Return CLng(reader.ReadInt32())
-                    Case Else : Return reader.ReadInt64()
-                End Select
-            Case &H6D ' floatn
-                reader.ReadByte()
-                Select Case reader.ReadByte()
-                    Case 0 : Return DBNull.Value
-                    Case 4 : Return CDbl(reader.ReadSingle())
-                    Case Else : Return reader.ReadDouble()
-                End Select
-            Case &H6A, &H6C ' decimaln, numericn
-                reader.ReadByte()
-                reader.ReadByte()
-                Dim scale = reader.ReadByte()
-                Dim length = reader.ReadByte()
-                If length = 0 Then Return DBNull.Value
-                Dim positive = reader.ReadByte() = 1
-                Dim magnitude = reader.ReadBytes(length - 1)
-                Dim value As Decimal = 0
-                For i = magnitude.Length - 1 To 0 Step -1
-                    value = value * 256 + magnitude(i)
-                Next
-                value /= CDec(Math.Pow(10, scale))
-                Return CDbl(If(positive, value, -value))
-            Case &H68 ' bitn
-                reader.ReadByte()
-                If reader.ReadByte() = 0 Then Return DBNull.Value
-                Return CLng(reader.ReadByte())
-            Case &H6F ' datetimen
-                reader.ReadByte()
-                If reader.ReadByte() = 0 Then Return DBNull.Value
-                Dim days = reader.ReadInt32()
-                Dim ticks = reader.ReadUInt32()
-                Return New DateTime(1900, 1, 1).AddDays(days).AddMilliseconds(ticks * 10.0 / 3).ToString("yyyy-MM-dd HH:mm:ss")
             Case Else
                 Throw New NotSupportedException("parameter type 0x" & type.ToString("X2"))
         End Select
