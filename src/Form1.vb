@@ -13,7 +13,7 @@ Public Class Form1
     Dim Queryy As String
     Dim Queryy1 As String
     Dim Queryy2 As String
-    Dim APP As Microsoft.Office.Interop.Excel.Application = New Excel.Application
+    Dim APP As Microsoft.Office.Interop.Excel.Application
     Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet
     Dim workbook As Microsoft.Office.Interop.Excel.Workbook
     Dim misValue As Object = System.Reflection.Missing.Value
@@ -612,7 +612,6 @@ Public Class Form1
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
 
 

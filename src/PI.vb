@@ -9,7 +9,7 @@ Public Class PI
     Dim Queryy2 As String
 
     'declaration for export to excel function
-    Dim APP As New Microsoft.Office.Interop.Excel.Application            'create instance of microsoft excel application
+    Dim APP As Microsoft.Office.Interop.Excel.Application
     Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet            'create a worksheet
     Dim workbook As Microsoft.Office.Interop.Excel.Workbook              'create a workbook
     Dim misValue As Object = System.Reflection.Missing.Value             'system uses a default value to represent absence of  value
@@ -482,7 +482,6 @@ Public Class PI
 
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
     End Sub
 

@@ -8,7 +8,7 @@ Imports Microsoft.Office.Interop
 Public Class View_Department_Amount
     Dim connectionString As String
     Dim Queryy As String
-    Dim APP As New Excel.Application
+    Dim APP As Excel.Application
 
     Dim worksheet As Excel.Worksheet
     Dim workbook As Excel.Workbook
@@ -160,9 +160,10 @@ Public Class View_Department_Amount
                                 End If
 
                             Catch ex As Exception
-                                ' On failure Label1 keeps the text from the previous load, and the
-                                ' message goes only to the console.
-                                Console.WriteLine(ex.Message)
+                                ' On failure Label1 is cleared, so no earlier total stands for this
+                                ' department, and the message is shown.
+                                Label1.Text = ""
+                                MsgBox(ex.Message)
                             End Try
                         End Using
                     End Using
@@ -184,7 +185,8 @@ Public Class View_Department_Amount
                                 End If
 
                             Catch ex As Exception
-                                Console.WriteLine(ex.Message)
+                                Label1.Text = ""
+                                MsgBox(ex.Message)
                             End Try
                         End Using
                     End Using
@@ -257,7 +259,8 @@ Public Class View_Department_Amount
                                 End If
 
                             Catch ex As Exception
-                                Console.WriteLine(ex.Message)
+                                Label1.Text = ""
+                                MsgBox(ex.Message)
                             End Try
                         End Using
                     End Using
@@ -279,7 +282,8 @@ Public Class View_Department_Amount
                                 End If
 
                             Catch ex As Exception
-                                Console.WriteLine(ex.Message)
+                                Label1.Text = ""
+                                MsgBox(ex.Message)
                             End Try
                         End Using
                     End Using
@@ -420,9 +424,6 @@ Public Class View_Department_Amount
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        ' Quit runs right after the workbook is made visible, on a workbook that has never been
-        ' saved.
-        appXL.Quit()
 
         appXL = Nothing
 

@@ -8,7 +8,7 @@ Public Class View_department_total
 
     End Sub
 
-    Dim APP As New Microsoft.Office.Interop.Excel.Application
+    Dim APP As Microsoft.Office.Interop.Excel.Application
     Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet
     Dim workbook As Microsoft.Office.Interop.Excel.Workbook
     Dim misValue As Object = System.Reflection.Missing.Value
@@ -108,7 +108,6 @@ Public Class View_department_total
             raXL = Nothing
             shXL = Nothing
             wbXl = Nothing
-            appXL.Quit()
             appXL = Nothing
 
         End With
@@ -169,7 +168,6 @@ Public Class View_department_total
             raXL = Nothing
             shXL = Nothing
             wbXl = Nothing
-            appXL.Quit()
             appXL = Nothing
 
         End With
@@ -204,13 +202,13 @@ Public Class View_department_total
             If RadioButton1.Checked = True Then
                 ' The grant mapping subtotal and the exception subtotal are added per department
                 ' in the outer query. Exception rows count only where the mapped department equals
-                ' the record's own Department. Because UNION is used, a row identical in both
-                ' department and amount is kept once.
-                CommandText = "select Grant_Department, CONVERT(varchar, CAST(SUM(Total) AS money), 1) As Total from ( select gm.Grant_Department, SUM(md.Current_Action_Amount) As Total from grant_mapping gm inner join merged_data_table md on gm.PI_name = md.PI_name and md.notice_date between @noticestartdate and @noticeenddate group by gm.Grant_Department UNION select gm.Grant_Department, SUM(md.Current_Action_Amount) As Total from Grant_Exception gm inner join merged_data_table md on gm.PI_name = md.PI_name and gm.Grant_Department=md.Department and md.notice_date between @noticestartdate and @noticeenddate group by gm.Grant_Department) cd group by Grant_department"
+                ' the record's own Department. UNION ALL keeps both subtotals even when they are
+                ' equal.
+                CommandText = "select Grant_Department, CONVERT(varchar, CAST(SUM(Total) AS money), 1) As Total from ( select gm.Grant_Department, SUM(md.Current_Action_Amount) As Total from grant_mapping gm inner join merged_data_table md on gm.PI_name = md.PI_name and md.notice_date between @noticestartdate and @noticeenddate group by gm.Grant_Department UNION ALL select gm.Grant_Department, SUM(md.Current_Action_Amount) As Total from Grant_Exception gm inner join merged_data_table md on gm.PI_name = md.PI_name and gm.Grant_Department=md.Department and md.notice_date between @noticestartdate and @noticeenddate group by gm.Grant_Department) cd group by Grant_department"
 
             End If
             If RadioButton2.Checked = True Then
-                CommandText = "select NIH_Department, CONVERT(varchar, CAST(SUM(Total) AS money), 1) As Total from ( select gm.NIH_Department, SUM(md.Current_Action_Amount) As Total from NIH_mapping gm inner join merged_data_table md on gm.PI_name = md.PI_name and md.notice_date between @noticestartdate and @noticeenddate group by gm.NIH_Department UNION select gm.NIH_Department, SUM(md.Current_Action_Amount) As Total from NIh_exception gm inner join merged_data_table md on gm.PI_name = md.PI_name and gm.NIH_Department=md.Department and md.notice_date between @noticestartdate and @noticeenddate group by gm.NIH_Department) cd group by NIH_Department"
+                CommandText = "select NIH_Department, CONVERT(varchar, CAST(SUM(Total) AS money), 1) As Total from ( select gm.NIH_Department, SUM(md.Current_Action_Amount) As Total from NIH_mapping gm inner join merged_data_table md on gm.PI_name = md.PI_name and md.notice_date between @noticestartdate and @noticeenddate group by gm.NIH_Department UNION ALL select gm.NIH_Department, SUM(md.Current_Action_Amount) As Total from NIh_exception gm inner join merged_data_table md on gm.PI_name = md.PI_name and gm.NIH_Department=md.Department and md.notice_date between @noticestartdate and @noticeenddate group by gm.NIH_Department) cd group by NIH_Department"
 
             End If
 
@@ -243,7 +241,7 @@ Public Class View_department_total
 
 
             ' Display the total of each column
-            Dim G1total As Integer = 0
+            Dim G1total As Decimal = 0
             ' AllowUserToAddRows is False, so RowCount holds only data rows and no placeholder row
             ' reaches the chart.
             For g As Integer = 1 To dtGrid.RowCount

@@ -9,10 +9,9 @@ Public Class View_monthly_report
     Dim connectionString As String
     Dim Queryy As String
     ''' <summary>
-    ''' As a New field, this starts an Excel instance when the form is constructed, before any
-    ''' export is clicked.
+    ''' Declared only, so no Excel instance starts with the form; each export creates its own.
     ''' </summary>
-    Dim APP As New Excel.Application
+    Dim APP As Excel.Application
     Dim worksheet As Excel.Worksheet
     Dim workbook As Excel.Workbook
     Dim misValue As Object = System.Reflection.Missing.Value
@@ -147,7 +146,6 @@ Public Class View_monthly_report
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
 
     End Sub
@@ -181,15 +179,13 @@ Public Class View_monthly_report
             series.Points.Clear()
         Next
 
-        Dim sum As Integer = 0
+        Dim sum As Decimal = 0
         With DataGridView1
             Dim iColCount As Integer = .Columns.Count
             For i = 1 To .RowCount
                 Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
                 Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                ' Convert.ToInt32 throws OverflowException once the running total passes
-                ' 2,147,483,647.
-                sum = System.Convert.ToInt32(sum + qn)
+                sum = sum + qn
                 ' The X label is the first three letters of the period, for example "July-2014"
                 ' gives "Jul". This throws if a row has fewer than three characters or a null
                 ' period.
@@ -206,7 +202,7 @@ Public Class View_monthly_report
             For i = 1 To .RowCount
                 Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
                 Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                sum = System.Convert.ToInt32(sum + qn)
+                sum = sum + qn
                 ' FY16 points get empty labels and line up with the FY15 month labels by position
                 ' only. That alignment holds only while both years return the same months in the
                 ' same order.
@@ -223,7 +219,7 @@ Public Class View_monthly_report
             For i = 1 To .RowCount
                 Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
                 Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                sum = System.Convert.ToInt32(sum + qn)
+                sum = sum + qn
                 ' FY14 points line up with FY15 by position, in the same way as FY16.
                 Chart1.Series("FY14").Points.AddXY("", qn)
 
@@ -244,7 +240,7 @@ Public Class View_monthly_report
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim FolderSelected As New FolderBrowserDialog
-        FolderSelected.ShowDialog()
+        If FolderSelected.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim path As String
 
         path = FolderSelected.SelectedPath
@@ -318,7 +314,6 @@ Public Class View_monthly_report
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
 
     End Sub
@@ -390,7 +385,6 @@ Public Class View_monthly_report
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class View_monthly_total
     Dim connectionString As String
     Dim Queryy As String
     Dim Queryy1 As String
-    Private APP As New Excel.Application
+    Private APP As Excel.Application
     Private worksheet As Excel.Worksheet, workbook As Excel.Workbook
     Private misValue As Object = Missing.Value
     Private appXL As Excel.Application
@@ -108,8 +108,9 @@ Public Class View_monthly_total
                     ' DBNull into an empty label.
                     Label8.Text = Convert.ToString(com.ExecuteScalar())
                 Catch ex As Exception
-                    ' Failures are only written to the console, so Label8 keeps its earlier text.
-                    Console.WriteLine(ex.Message)
+                    ' On failure Label8 is cleared, so no earlier total stands for this range.
+                    Label8.Text = ""
+                    MsgBox(ex.Message)
                 End Try
             End Using
         End Using
@@ -127,7 +128,7 @@ Public Class View_monthly_total
                 con.Open()
                 Label5.Text = Convert.ToString(cmd.ExecuteScalar())
             Catch ex As Exception
-                Console.WriteLine(ex.Message)
+                MsgBox(ex.Message)
             End Try
 
         End Using
@@ -234,7 +235,6 @@ Public Class View_monthly_total
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
     End Sub
 End Class

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Microsoft.Office.Interop.Excel
 
 Public Class search
-    Dim APP As New Microsoft.Office.Interop.Excel.Application
+    Dim APP As Microsoft.Office.Interop.Excel.Application
     Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet
     Dim workbook As Microsoft.Office.Interop.Excel.Workbook
     Dim misValue As Object = System.Reflection.Missing.Value
@@ -29,15 +29,17 @@ Public Class search
         Dim items As New List(Of String)
         Dim col As New AutoCompleteStringCollection
         Try
-            Dim dr As SqlDataReader = command.ExecuteReader()
-            While dr.Read
-                ' A NULL PI_Name becomes an empty string through ToString, so it appears as a
-                ' blank suggestion.
-                items.Add(dr("PI_Name").ToString())
-            End While
-            ' The reader must be closed before the next ExecuteReader on this connection, because
-            ' the connection allows only one open reader at a time.
-            dr.Close()
+            Using dr As SqlDataReader = command.ExecuteReader()
+                While dr.Read
+                    ' A NULL PI_Name becomes an empty string through ToString, so it appears as a
+                    ' blank suggestion.
+                    items.Add(dr("PI_Name").ToString())
+                End While
+                ' The reader must be closed before the next ExecuteReader on this connection,
+                ' because the connection allows only one open reader at a time. Using closes it
+                ' after an error too.
+                dr.Close()
+            End Using
         Catch ex As SqlClient.SqlException
             MessageBox.Show("There was an error accessing your data. DETAIL: " & ex.ToString())
         End Try
@@ -54,11 +56,12 @@ Public Class search
         Dim items1 As New List(Of String)
         Dim col1 As New AutoCompleteStringCollection
         Try
-            Dim dr1 As SqlDataReader = command1.ExecuteReader()
-            While dr1.Read
-                items1.Add(dr1("Sponsor_Award_Number").ToString())
-            End While
-            dr1.Close()
+            Using dr1 As SqlDataReader = command1.ExecuteReader()
+                While dr1.Read
+                    items1.Add(dr1("Sponsor_Award_Number").ToString())
+                End While
+                dr1.Close()
+            End Using
         Catch ex As SqlClient.SqlException
             MessageBox.Show("There was an error accessing your data. DETAIL: " & ex.ToString())
         End Try
@@ -73,11 +76,12 @@ Public Class search
         Dim items2 As New List(Of String)
         Dim col2 As New AutoCompleteStringCollection
         Try
-            Dim dr2 As SqlDataReader = command2.ExecuteReader()
-            While dr2.Read
-                items2.Add(dr2("Sponsor_Type").ToString())
-            End While
-            dr2.Close()
+            Using dr2 As SqlDataReader = command2.ExecuteReader()
+                While dr2.Read
+                    items2.Add(dr2("Sponsor_Type").ToString())
+                End While
+                dr2.Close()
+            End Using
         Catch ex As SqlClient.SqlException
             MessageBox.Show("There was an error accessing your data. DETAIL: " & ex.ToString())
         End Try
@@ -85,6 +89,7 @@ Public Class search
         TextBox3.AutoCompleteCustomSource = col2
         TextBox3.AutoCompleteMode = AutoCompleteMode.SuggestAppend
         TextBox3.AutoCompleteSource = AutoCompleteSource.CustomSource
+        connection.Close()
     End Sub
 
 
@@ -247,7 +252,6 @@ Public Class search
         raXL = Nothing
         shXL = Nothing
         wbXl = Nothing
-        appXL.Quit()
         appXL = Nothing
     End Sub
 End Class

@@ -1,7 +1,8 @@
 ' Stand-in for Microsoft Excel (a host program that can't be had here): the interop types the
-' forms' exports call, no more. It keeps the cells of each workbook's sheet, and Quit writes each
-' sheet as tab-separated text, row by row, into the folder named by EXCEL_STANDIN_DIR (the temp
-' folder when unset), one new file per workbook.
+' forms' exports call, no more. It keeps the cells of each workbook's sheet. When the program hands
+' Excel to the user (UserControl = True), it shows each sheet as tab-separated text, row by row, in
+' a new file in the folder named by EXCEL_STANDIN_DIR (the temp folder when unset), one file per
+' workbook. Quit closes Excel without saving, so those files go.
 Imports System.Collections.Generic
 Imports System.Globalization
 Imports System.IO
@@ -12,22 +13,39 @@ Namespace Microsoft.Office.Interop.Excel
 
     <ProgId("Excel.Application")>
     Public Class Application
+        Private ReadOnly Shown As New List(Of String)
+        Private HandedOver As Boolean
         Public Property Visible As Boolean
-        Public Property UserControl As Boolean
         Public ReadOnly Property Workbooks As New Workbooks
 
-        ''' <summary>Writes each workbook's sheet to its own new file.</summary>
+        ''' <summary>True hands Excel to the user: each workbook's sheet is written to its own new file.</summary>
+        Public Property UserControl As Boolean
+            Get
+                Return HandedOver
+            End Get
+            Set(value As Boolean)
+                HandedOver = value
+                If Not value Then Return
+                Dim folder = Environment.GetEnvironmentVariable("EXCEL_STANDIN_DIR")
+                If String.IsNullOrEmpty(folder) Then folder = Path.GetTempPath()
+                Directory.CreateDirectory(folder)
+                For Each book In Workbooks.Items
+                    Dim name As String
+                    Do
+                        name = Path.Combine(folder, "workbook-" & DateTime.Now.ToString("yyyyMMdd-HHmmss-fffffff") & ".tsv")
+                    Loop While File.Exists(name)
+                    File.WriteAllText(name, book.ActiveSheet.ToText(), New UTF8Encoding(False))
+                    Shown.Add(name)
+                Next
+            End Set
+        End Property
+
+        ''' <summary>Closes Excel and its workbooks unsaved: the files that showed them go.</summary>
         Public Sub Quit()
-            Dim folder = Environment.GetEnvironmentVariable("EXCEL_STANDIN_DIR")
-            If String.IsNullOrEmpty(folder) Then folder = Path.GetTempPath()
-            Directory.CreateDirectory(folder)
-            For Each book In Workbooks.Items
-                Dim name As String
-                Do
-                    name = Path.Combine(folder, "workbook-" & DateTime.Now.ToString("yyyyMMdd-HHmmss-fffffff") & ".tsv")
-                Loop While File.Exists(name)
-                File.WriteAllText(name, book.ActiveSheet.ToText(), New UTF8Encoding(False))
+            For Each name In Shown
+                File.Delete(name)
             Next
+            Shown.Clear()
             Workbooks.Items.Clear()
         End Sub
     End Class

@@ -41,6 +41,12 @@ Public Class ChartTests
         Return count
     End Function
 
+    ''' <summary>Runs the body with an FY15 award of 2,200,000,000.25 to Smith (Cardiology).</summary>
+    Private Shared Sub WithLargeAward(body As Action)
+        Ui.WithChange("insert into merged_data_table (Document_Number, PI_Name, Department, Current_Action_Amount, Notice_Date) values (@p0, @p1, @p2, @p3, @p4)",
+                      "delete from merged_data_table where Document_Number = @p0", {"DOC-LARGE", "Smith", "Cardiology", "2200000000.25", "2015-02-10"}, body)
+    End Sub
+
     <Fact>
     Public Sub DepartmentTotalsOnOpenCountGrantsPerSponsorType()
         Ui.Run(Sub() Assert.Equal({"Federal|5", "Foundation|2", "Industry|2"}, Ui.Cells(OpenTotals().DataGridView2)))
@@ -62,6 +68,17 @@ Public Class ChartTests
                        Assert.Equal([case].Item2, Ui.Cells(screen.DataGridView1))
                        Assert.Equal([case].Item3, Points(screen.Chart1.Series("Amount")))
                    Next
+                   ' An exception subtotal equal to the mapping subtotal is added, not merged into it.
+                   screen.RadioButton1.PerformClick()
+                   Ui.WithChange("insert into Grant_exception (PI_Name, Grant_Department) values (@p0, @p1)", "delete from Grant_exception where PI_Name = @p0 and Grant_Department = @p1", {"Smith", "Cardiology"},
+                                 Sub()
+                                     screen.Button5.PerformClick()
+                                     Assert.Equal("Cardiology|3,501.50", Ui.Cells(screen.DataGridView1)(0))
+                                 End Sub)
+                   WithLargeAward(Sub()
+                                      screen.Button5.PerformClick()
+                                      Assert.Equal("Cardiology|2200001751", Points(screen.Chart1.Series("Amount"))(0))
+                                  End Sub)
                End Sub)
     End Sub
 
@@ -105,6 +122,10 @@ Public Class ChartTests
                    Assert.Equal({"Jul|1500.25", "Nov|250.5", "Dec|1800.8", "Jan|3200.75", "May|5000.1"}, Points(screen.Chart1.Series("FY15")))
                    Assert.Equal({"|4100.4", "|2100.3", "|750.35"}, Points(screen.Chart1.Series("FY16")))
                    Assert.Equal({"|1200.45", "|980.6"}, Points(screen.Chart1.Series("FY14")))
+                   WithLargeAward(Sub()
+                                      OpenMonthly().Button4.PerformClick()
+                                      Assert.Contains("Feb|2200000000.25", Points(Ui.Screens.View_monthly_report.Chart1.Series("FY15")))
+                                  End Sub)
                End Sub)
     End Sub
 
@@ -114,6 +135,12 @@ Public Class ChartTests
                    Dim screen = OpenMonthly()
                    screen.Button4.PerformClick()
                    Assert.True(SavedBarPixels(screen.Button5, "Monthly_Report.png") > 100)
+                   ' A cancelled dialog saves nothing, not even at the drive's root.
+                   Dim root = Path.Combine(Path.GetPathRoot(Environment.CurrentDirectory), "Monthly_Report.png")
+                   File.Delete(root)
+                   Ui.FolderAnswer = Nothing
+                   screen.Button5.PerformClick()
+                   Assert.False(File.Exists(root))
                End Sub)
     End Sub
 

@@ -39,6 +39,11 @@ Public Class DepartmentAmountTests
                        Assert.Equal([case].Item3, screen.Label1.Text)
                    Next
                    Assert.True(screen.Label1.Visible)
+                   ' With the database out of reach, the earlier total gives way to the error.
+                   Ui.SetField(screen, "connectionString", "Data Source=127.0.0.1,1;Connect Timeout=2;User ID=report_user;Password=report")
+                   screen.Button1.PerformClick()
+                   Assert.Equal("", screen.Label1.Text)
+                   Assert.Single(Ui.Messages)
                End Sub)
     End Sub
 

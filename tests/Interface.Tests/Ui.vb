@@ -18,7 +18,7 @@ Imports System.Threading
 Public NotInheritable Class Ui
     ''' <summary>The texts of the message boxes answered, oldest first.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
-    ''' <summary>The folder that a folder dialog is answered with.</summary>
+    ''' <summary>The folder that a folder dialog is answered with; Nothing cancels the dialog.</summary>
     Public Shared FolderAnswer As String
     Private Shared ReadOnly Server As Process = StartServer()
     Private Shared ReadOnly Pump As New MessagePump
@@ -122,7 +122,7 @@ Public NotInheritable Class Ui
                 Case "DialogForm"
                     Dim folders = TryCast(Field(dialog, "owner"), FolderBrowserDialog)
                     If folders IsNot Nothing Then folders.SelectedPath = FolderAnswer
-                    dialog.DialogResult = DialogResult.OK
+                    dialog.DialogResult = If(FolderAnswer Is Nothing, DialogResult.Cancel, DialogResult.OK)
             End Select
         Next
     End Sub
@@ -130,6 +130,32 @@ Public NotInheritable Class Ui
     Private Shared Function Field(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
     End Function
+
+    ''' <summary>Sets a private field of a form, as a connection string that its load set.</summary>
+    Public Shared Sub SetField(target As Object, name As String, value As Object)
+        target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(target, value)
+    End Sub
+
+    ''' <summary>Runs the body with one statement's change in the database (values bound as @p0, @p1 ...), then the undo statement.</summary>
+    Public Shared Sub WithChange(change As String, undo As String, values As String(), body As Action)
+        Dim run = Sub(statement As String)
+                      Using connection As New SqlConnection(ConfigurationManager.ConnectionStrings("research").ConnectionString)
+                          Using command As New SqlCommand(statement, connection)
+                              For i = 0 To values.Length - 1
+                                  command.Parameters.AddWithValue("@p" & i, values(i))
+                              Next
+                              connection.Open()
+                              command.ExecuteNonQuery()
+                          End Using
+                      End Using
+                  End Sub
+        run(change)
+        Try
+            body()
+        Finally
+            run(undo)
+        End Try
+    End Sub
 
     ''' <summary>Runs an export with the Excel stand-in writing into a new folder; returns the sheet's lines.</summary>
     Public Shared Function Export(button As Button) As String()
