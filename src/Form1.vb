@@ -32,8 +32,8 @@ Public Class Form1
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        Dim atr As String = ""
-        Dim tr As Object
+        Dim columnList As String = ""
+        Dim column As Object
         Dim start_date As String
         Dim end_date As String
 
@@ -57,26 +57,26 @@ Public Class Form1
             MsgBox("You must check at least one item in Sponsor Parameter.")
             Exit Sub
         Else
-            ' Each checked column adds "name," to atr. The last comma is cut off after the loop.
-            For Each tr In CheckedListBox4.CheckedItems
+            ' Each checked column adds "name," to columnList. The last comma is cut off after the loop.
+            For Each column In CheckedListBox4.CheckedItems
 
                 ' The list item "Department" is replaced by the department column of the chosen
                 ' mapping, since that is the name the inner select gives it. RadioButton1 and
                 ' RadioButton2 share GroupBox6 and one starts checked, so exactly one of them
                 ' appends.
-                If tr.ToString.Equals("Department") Then
+                If column.ToString.Equals("Department") Then
                     If RadioButton1.Checked Then
-                        atr += "Grant_department,"
+                        columnList += "Grant_department,"
                     End If
                     If RadioButton2.Checked Then
-                        atr += "NIH_department,"
+                        columnList += "NIH_department,"
                     End If
                 Else
                     ' Other names come from INFORMATION_SCHEMA and go in square brackets with "]"
                     ' doubled, T-SQL's escape inside a bracketed identifier. For example, a]b
                     ' becomes [a]]b]. Each must also be a column the inner select lists, or SQL
                     ' Server rejects the query.
-                    atr += "[" + tr.ToString.Replace("]", "]]") + "],"
+                    columnList += "[" + column.ToString.Replace("]", "]]") + "],"
                 End If
 
             Next
@@ -85,7 +85,7 @@ Public Class Form1
             ' Cutting at the last comma relies on at least one checked column, which the
             ' validation above ensures, and on every branch ending in a comma. With no comma,
             ' LastIndexOf returns -1 and Substring throws.
-            atr = atr.Substring(0, atr.LastIndexOf(","))
+            columnList = columnList.Substring(0, columnList.LastIndexOf(","))
 
             If RadioButton1.Checked = True Then
 
@@ -96,7 +96,7 @@ Public Class Form1
                 ' in January for 100 and in March for 50 give one row, taken from the March
                 ' notice, with Current_Action_Amount 150. If two rows share that latest date, both
                 ' come back, each carrying the full sum.
-                Queryy1 = "select " & atr & " from ( select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ,c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.Grant_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI,c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date,c.Current_Period_End_Date,c.Project_End_Date, c.Anticipated_Total, c.Obligated_Amount_To_Date,c.On_Campus_Rate,c.Off_Campus_Rate,c.Max_Account_Number,c.Co_PI_Name,c.Document_Finalized_Date from merged_data_table c inner join ( select Sponsor_Award_Number, Account_Number  ,max(Notice_Date) as max_date,sum(Current_Action_Amount) as amount,sum(Direct_Cost) as dc ,sum(Indirect_Direct_Cost) as dd from merged_data_table where Notice_Date between @noticestartdate and @noticeenddate group by Sponsor_Award_Number, Account_Number ) c2 on c2.sponsor_award_number = c.sponsor_award_number and c2.Account_Number = c.Account_Number  and c2.max_date = c.notice_date inner join Grant_mapping gm on c.PI_Name = gm.PI_Name and gm.Grant_Department in "
+                Queryy1 = "select " & columnList & " from ( select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ,c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.Grant_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI,c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date,c.Current_Period_End_Date,c.Project_End_Date, c.Anticipated_Total, c.Obligated_Amount_To_Date,c.On_Campus_Rate,c.Off_Campus_Rate,c.Max_Account_Number,c.Co_PI_Name,c.Document_Finalized_Date from merged_data_table c inner join ( select Sponsor_Award_Number, Account_Number  ,max(Notice_Date) as max_date,sum(Current_Action_Amount) as amount,sum(Direct_Cost) as dc ,sum(Indirect_Direct_Cost) as dd from merged_data_table where Notice_Date between @noticestartdate and @noticeenddate group by Sponsor_Award_Number, Account_Number ) c2 on c2.sponsor_award_number = c.sponsor_award_number and c2.Account_Number = c.Account_Number  and c2.max_date = c.notice_date inner join Grant_mapping gm on c.PI_Name = gm.PI_Name and gm.Grant_Department in "
                 ' The second half of the union uses Grant_exception, which also requires the
                 ' mapped department to equal the row's own Department. UNION drops rows that both
                 ' halves return identically.
@@ -106,71 +106,71 @@ Public Class Form1
 
                 ' NIH report, with the same shape as the Grant queries but using NIH_mapping,
                 ' NIH_exception and NIH_Department.
-                Queryy1 = "select " & atr & " from ( select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ,c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.NIH_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI,c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date,c.Current_Period_End_Date,c.Project_End_Date, c.Anticipated_Total, c.Obligated_Amount_To_Date,c.On_Campus_Rate,c.Off_Campus_Rate,c.Max_Account_Number,c.Co_PI_Name,c.Document_Finalized_Date from merged_data_table c inner join ( select Sponsor_Award_Number, Account_Number  ,max(Notice_Date) as max_date,sum(Current_Action_Amount) as amount,sum(Direct_Cost) as dc ,sum(Indirect_Direct_Cost) as dd from merged_data_table where Notice_Date between @noticestartdate and @noticeenddate group by Sponsor_Award_Number, Account_Number ) c2 on c2.sponsor_award_number = c.sponsor_award_number and c2.Account_Number = c.Account_Number  and c2.max_date = c.notice_date inner join NIH_mapping gm on c.PI_Name = gm.PI_Name and gm.NIH_Department in "
+                Queryy1 = "select " & columnList & " from ( select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ,c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.NIH_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI,c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date,c.Current_Period_End_Date,c.Project_End_Date, c.Anticipated_Total, c.Obligated_Amount_To_Date,c.On_Campus_Rate,c.Off_Campus_Rate,c.Max_Account_Number,c.Co_PI_Name,c.Document_Finalized_Date from merged_data_table c inner join ( select Sponsor_Award_Number, Account_Number  ,max(Notice_Date) as max_date,sum(Current_Action_Amount) as amount,sum(Direct_Cost) as dc ,sum(Indirect_Direct_Cost) as dd from merged_data_table where Notice_Date between @noticestartdate and @noticeenddate group by Sponsor_Award_Number, Account_Number ) c2 on c2.sponsor_award_number = c.sponsor_award_number and c2.Account_Number = c.Account_Number  and c2.max_date = c.notice_date inner join NIH_mapping gm on c.PI_Name = gm.PI_Name and gm.NIH_Department in "
                 Queryy2 = "select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ,c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.NIH_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI,c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date,c.Current_Period_End_Date,c.Project_End_Date, c.Anticipated_Total, c.Obligated_Amount_To_Date,c.On_Campus_Rate,c.Off_Campus_Rate,c.Max_Account_Number,c.Co_PI_Name,c.Document_Finalized_Date from merged_data_table c inner join ( select Sponsor_Award_Number, Account_Number , max(Notice_Date) as max_date,sum(Current_Action_Amount) as amount,sum(Direct_Cost) as dc ,sum(Indirect_Direct_Cost) as dd from merged_data_table where Notice_Date between @noticestartdate and @noticeenddate group by Sponsor_Award_Number,Account_Number ) c2 on c2.sponsor_award_number = c.sponsor_award_number and c2.Account_Number = c.Account_Number  and c2.max_date = c.notice_date inner join NIH_exception gm on c.PI_Name = gm.PI_Name and gm.NIH_Department= c.Department and  gm.NIH_Department in "
             End If
 
-            Dim c As Integer
-            Dim add As String = "("
+            Dim deptChecked As Integer
+            Dim deptList As String = "("
             Dim deptValues As New List(Of String)
             Dim tranValues As New List(Of String)
             Dim sponsorValues As New List(Of String)
 
-            ' c becomes 1 only when some department is checked, which the validation above
+            ' deptChecked becomes 1 only when some department is checked, which the validation above
             ' ensures.
             For Each it In CheckedListBox1.CheckedItems
-                c = 1
+                deptChecked = 1
                 ' The placeholder number is taken from deptValues.Count before the Add. This makes
                 ' @dept0..@deptN-1 match the list indexes used when the parameters are bound. Two
                 ' departments give "(@dept0, @dept1, ".
-                add = add & "@dept" & deptValues.Count & ", "
+                deptList = deptList & "@dept" & deptValues.Count & ", "
                 deptValues.Add(it.ToString)
             Next
 
-            If c = 1 Then
+            If deptChecked = 1 Then
                 ' Cuts the trailing ", ", so "(@dept0, @dept1, " becomes "(@dept0, @dept1)".
-                add = add.Substring(0, add.LastIndexOf(","))
-                add = add + ")"
+                deptList = deptList.Substring(0, deptList.LastIndexOf(","))
+                deptList = deptList + ")"
 
                 ' The same department placeholders go into both halves, and one parameter serves
                 ' every use of its name.
-                Queryy1 = Queryy1 & add & " "
+                Queryy1 = Queryy1 & deptList & " "
 
                 ' Queryy2 closes the derived table opened in Queryy1 and names it dtt. The union
                 ' therefore sits inside dtt, and the WHERE and ORDER BY added below apply to the
                 ' combined rows.
-                Queryy2 = Queryy2 + add & " ) dtt"
+                Queryy2 = Queryy2 + deptList & " ) dtt"
 
                 Queryy = Queryy1 & " Union " & Queryy2
 
 
-                Dim ct As Integer
-                Dim addd As String = "("
+                Dim tranChecked As Integer
+                Dim tranList As String = "("
                 ' Same placeholder scheme as the departments, giving @tran0, @tran1 and so on.
                 For Each it In CheckedListBox2.CheckedItems
-                    ct = 1
-                    addd = addd & "@tran" & tranValues.Count & ", "
+                    tranChecked = 1
+                    tranList = tranList & "@tran" & tranValues.Count & ", "
                     tranValues.Add(it.ToString)
                 Next
 
-                If ct = 1 Then
-                    addd = addd.Substring(0, addd.LastIndexOf(","))
-                    addd = addd + ")"
+                If tranChecked = 1 Then
+                    tranList = tranList.Substring(0, tranList.LastIndexOf(","))
+                    tranList = tranList + ")"
 
                 End If
 
-                Dim d As Integer
-                Dim addto As String = "("
+                Dim sponsorChecked As Integer
+                Dim sponsorList As String = "("
                 ' Same placeholder scheme again, giving @sponsor0, @sponsor1 and so on.
                 For Each it In CheckedListBox3.CheckedItems
-                    d = 1
-                    addto = addto & "@sponsor" & sponsorValues.Count & ", "
+                    sponsorChecked = 1
+                    sponsorList = sponsorList & "@sponsor" & sponsorValues.Count & ", "
                     sponsorValues.Add(it.ToString)
                 Next
 
-                If d = 1 Then
-                    addto = addto.Substring(0, addto.LastIndexOf(","))
-                    addto = addto + ")"
+                If sponsorChecked = 1 Then
+                    sponsorList = sponsorList.Substring(0, sponsorList.LastIndexOf(","))
+                    sponsorList = sponsorList + ")"
 
                 End If
 
@@ -196,9 +196,9 @@ Public Class Form1
                     Queryy = Queryy + " where "
                 End If
 
-                ' addd already ends with ")", so ")and" is valid SQL. These filters and the sort
+                ' tranList already ends with ")", so ")and" is valid SQL. These filters and the sort
                 ' use columns of dtt, not the chosen output columns.
-                Queryy = Queryy + " transaction_type in " + addd + "and sponsor_type in " & addto & " order by sponsor_award_number"
+                Queryy = Queryy + " transaction_type in " + tranList + "and sponsor_type in " & sponsorList & " order by sponsor_award_number"
             End If
 
             Using con = New SqlConnection(connectionString)
@@ -553,7 +553,6 @@ Public Class Form1
         shXL = wbXl.ActiveSheet
 
         With DataGridView1
-            Dim cnt As Integer = DataGridView1.Columns.Count
             For Each column In DataGridView1.Columns
                 shXL.Cells(1, column.Index + 1).Columns.AutoFit()
                 shXL.Cells(1, column.Index + 1).Value = column.Name.ToString
@@ -566,23 +565,23 @@ Public Class Form1
                     ' Only String, Int32, DateTime, Decimal and Double values are written. Cells
                     ' of any other type, including DBNull, stay blank.
                     If TypeOf .Rows(row - 1).Cells(column).Value Is String Then
-                        Dim ff As String = TryCast(.Rows(row - 1).Cells(column).Value, String)
-                        If (ff Is Nothing) Then
+                        Dim strValue As String = TryCast(.Rows(row - 1).Cells(column).Value, String)
+                        If (strValue Is Nothing) Then
                             shXL.Cells(row + 1, column + 1).Value = " "
                         Else
                             ' Text format is set before the value so Excel keeps the string as
                             ' typed instead of converting it to a number or date. Leading zeros,
                             ' for example, are kept.
                             shXL.Cells(row + 1, column + 1).NumberFormat = "@"
-                            shXL.Cells(row + 1, column + 1).Value = "" & ff & ""
+                            shXL.Cells(row + 1, column + 1).Value = strValue
                         End If
 
 
                     ElseIf TypeOf .Rows(row - 1).Cells(column).Value Is System.Int32 Then
                         shXL.Cells(row + 1, column + 1).NumberFormat = "@"
-                        Dim UserID As Integer = CType(.Rows(row - 1).Cells(column).Value, Integer)
+                        Dim intValue As Integer = CType(.Rows(row - 1).Cells(column).Value, Integer)
 
-                        shXL.Cells(row + 1, column + 1).Value = UserID
+                        shXL.Cells(row + 1, column + 1).Value = intValue
                     ElseIf TypeOf .Rows(row - 1).Cells(column).Value Is System.DateTime Then
                         Dim item As Date = CType(.Rows(row - 1).Cells(column).Value, Date)
                         shXL.Cells(row + 1, column + 1).Value = item
@@ -594,8 +593,8 @@ Public Class Form1
                         Dim value As Decimal = CType(.Rows(row - 1).Cells(column).Value, Decimal)
                         shXL.Cells(row + 1, column + 1).Value = value
                     ElseIf TypeOf .Rows(row - 1).Cells(column).Value Is System.Double Then
-                        Dim graphData As Double = CType(.Rows(row - 1).Cells(column).Value, Double)
-                        shXL.Cells(row + 1, column + 1).value = graphData
+                        Dim doubleValue As Double = CType(.Rows(row - 1).Cells(column).Value, Double)
+                        shXL.Cells(row + 1, column + 1).value = doubleValue
                     End If
 
                 Next
