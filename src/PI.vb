@@ -93,31 +93,31 @@ Public Class PI
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         ' attributes for selection start
-        Dim cd_text As String = ""
-        Dim chk As Object
+        Dim columnList As String = ""
+        Dim columnItem As Object
         Dim colChecked As Boolean = False
-        ' The column list is built only in View by PI mode. In Total mode cd_text stays empty and
+        ' The column list is built only in View by PI mode. In Total mode columnList stays empty and
         ' is never used.
         If RadioButton6.Checked = True Then
 
-            For Each chk In CheckedListBox4.CheckedItems
+            For Each columnItem In CheckedListBox4.CheckedItems
                 ' The inner select exposes gm.Grant_Department or gm.NIH_Department, never
                 ' c.Department. The "Department" choice is therefore translated to whichever one
                 ' the chosen report outputs.
-                If chk.ToString().Equals("Department") Then
+                If columnItem.ToString().Equals("Department") Then
                     colChecked = True
                     If RadioButton1.Checked = True Then
-                        cd_text = cd_text & "Grant_department,"
+                        columnList = columnList & "Grant_department,"
 
                     End If
                     If RadioButton2.Checked = True Then
-                        cd_text = cd_text & "NIH_department,"
+                        columnList = columnList & "NIH_department,"
                     End If
                 Else
                     colChecked = True
                     ' Doubling "]" keeps a column name as one quoted identifier, so a]b becomes
                     ' [a]]b].
-                    cd_text = cd_text & "[" & chk.ToString.Replace("]", "]]") & "],"
+                    columnList = columnList & "[" & columnItem.ToString.Replace("]", "]]") & "],"
 
                 End If
             Next
@@ -126,7 +126,7 @@ Public Class PI
                 ' This removes the trailing comma, so "[A],[B]," becomes "[A],[B]". It runs only
                 ' when at least one column was checked, because otherwise LastIndexOf would return
                 ' -1.
-                cd_text = cd_text.Substring(0, cd_text.LastIndexOf(","))
+                columnList = columnList.Substring(0, columnList.LastIndexOf(","))
             End If
 
         End If
@@ -134,24 +134,24 @@ Public Class PI
 
 
         'Getting the Pi_Names from the Checklist' 
-        Dim c_text As String = "("
-        Dim chkk As Object
-        Dim colCheckedd As Boolean = False
+        Dim piList As String = "("
+        Dim piItem As Object
+        Dim piChecked As Boolean = False
         Dim piNames As New List(Of String)
-        For Each chkk In CheckedListBox1.CheckedItems
-            colCheckedd = True
+        For Each piItem In CheckedListBox1.CheckedItems
+            piChecked = True
             ' The placeholder index is taken before Add, so the nth checked name always binds to
             ' @pi(n-1). The parameter loops below rely on this same numbering.
-            c_text = c_text & "@pi" & piNames.Count & ", "
-            piNames.Add(chkk.ToString)
+            piList = piList & "@pi" & piNames.Count & ", "
+            piNames.Add(piItem.ToString)
         Next
 
-        If colCheckedd = True Then
-            ' This turns "(@pi0, @pi1, " into "(@pi0, @pi1)". With no PI checked, c_text stays
-            ' "(", and every query run is guarded by colCheckedd so that text never reaches the
+        If piChecked = True Then
+            ' This turns "(@pi0, @pi1, " into "(@pi0, @pi1)". With no PI checked, piList stays
+            ' "(", and every query run is guarded by piChecked so that text never reaches the
             ' server.
-            c_text = c_text.Substring(0, c_text.LastIndexOf(","))
-            c_text = c_text & ")"
+            piList = piList.Substring(0, piList.LastIndexOf(","))
+            piList = piList & ")"
         End If
 
 
@@ -174,7 +174,7 @@ Public Class PI
                     ' and 50 on one award and account give a single row with Current_Action_Amount
                     ' 150 and the other fields of the later notice. If two rows share that latest
                     ' date, both join and each shows the full sum.
-                    Queryy1 = "select " + cd_text + " from (" _
+                    Queryy1 = "select " + columnList + " from (" _
                         & " select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ," _
                         & "c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.Grant_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI," _
                         & "c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date," _
@@ -200,7 +200,7 @@ Public Class PI
                         & " inner join Grant_exception gm on c.PI_Name = gm.PI_Name and gm.Grant_Department= c.Department and  gm.PI_name in "
                 End If
                 If RadioButton2.Checked = True Then
-                    Queryy1 = "select " + cd_text + " from (" _
+                    Queryy1 = "select " + columnList + " from (" _
                         & " select c.Sponsor_Award_Number, c.Account_Number,c.KC_Award_Number, c.Document_Number,c.KC_Award_Version, c.PCR_ID, c.Award_Status,c.Award_Type,c.Activity_Type,c.Transaction_Type ," _
                         & "c2.amount As Current_Action_Amount, c2.dc as Direct_Cost, c2.dd as Indirect_direct_cost, c.Notice_Date, c.Project_Title,c.School, gm.NIH_Department,c.PI_Person_ID,c.PI_Name,c.Number_of_COPI," _
                         & "c.Sponsor_Code,c.Sponsor_Acronym,c.Sponsor_Name,c.Sponsor_Type,c.Prime_Sponsor_Code,c.Prime_Sponsor_Acronym,c.Prime_Sponsor_Name,c.Project_Start_Date," _
@@ -226,8 +226,8 @@ Public Class PI
                         & " inner join NIH_exception gm on c.PI_Name = gm.PI_Name and gm.NIH_Department= c.Department and  gm.PI_name in "
 
                 End If
-                Queryy1 = Queryy1 + c_text + " "
-                Queryy2 = Queryy2 + c_text + " ) dtt"
+                Queryy1 = Queryy1 + piList + " "
+                Queryy2 = Queryy2 + piList + " ) dtt"
                 Queryy = Queryy1 + " Union " + Queryy2
 
             End If
@@ -238,7 +238,7 @@ Public Class PI
                 If RadioButton6.Checked = True Then
                     ' Detail mode needs at least one PI and at least one column, since an empty
                     ' select list cannot form valid SQL.
-                    If colCheckedd = True And colChecked = True Then
+                    If piChecked = True And colChecked = True Then
 
                         Using con As New SqlConnection(connectionString)
                             Using cmd As SqlCommand = con.CreateCommand()
@@ -254,8 +254,8 @@ Public Class PI
                                     Queryy = Queryy & " where Account_Number not like '51%' order by PI_name"
                                 End If
                                 cmd.CommandText = Queryy
-                                cmd.Parameters.AddWithValue("@noticestartdate", (startDate))
-                                cmd.Parameters.AddWithValue("@noticeenddate", (endDate))
+                                cmd.Parameters.AddWithValue("@noticestartdate", startDate)
+                                cmd.Parameters.AddWithValue("@noticeenddate", endDate)
                                 For p As Integer = 0 To piNames.Count - 1
                                     cmd.Parameters.AddWithValue("@pi" & p, piNames(p))
                                 Next
@@ -275,7 +275,7 @@ Public Class PI
                 End If
                 If RadioButton7.Checked = True Then
                     ' Total mode needs only a PI. Its columns are fixed in the query.
-                    If colCheckedd = True Then
+                    If piChecked = True Then
                         ' The account filter goes into the join conditions of both halves. For an
                         ' inner join this limits the rows in the same way a WHERE clause would.
                         Dim q_extra As String = ""
@@ -296,20 +296,20 @@ Public Class PI
                             & " on dm.PI_Name = cd.PI_Name" _
                             & " and cd.Notice_Date between @noticestartdate and @noticeenddate " _
                             & q_extra _
-                            & " and cd.PI_Name in " + c_text _
+                            & " and cd.PI_Name in " + piList _
                             & " group by dm.Grant_Department,cd.PI_Name union" _
                             & " select cd.PI_Name,dm.Grant_Department ,sum(cd.Current_Action_Amount) as Current_Action_Amount, sum(cd.Direct_Cost) as Direct_Cost, sum(cd.Indirect_Direct_Cost) as Indirect_Direct_Cost from merged_data_table cd inner join Grant_Exception dm" _
                             & " on dm.PI_Name = cd.PI_Name" _
                             & " and dm.Grant_Department = cd.Department " _
                             & q_extra _
                             & " and Notice_Date between @noticestartdate and @noticeenddate" _
-                            & " and dm.PI_Name in " + c_text _
+                            & " and dm.PI_Name in " + piList _
                             & " group by dm.Grant_Department,cd.PI_Name"
                         Using con As New SqlConnection(connectionString)
                             Using cmd As SqlCommand = con.CreateCommand()
                                 cmd.CommandText = Queryy
-                                cmd.Parameters.AddWithValue("@noticestartdate", (startDate))
-                                cmd.Parameters.AddWithValue("@noticeenddate", (endDate))
+                                cmd.Parameters.AddWithValue("@noticestartdate", startDate)
+                                cmd.Parameters.AddWithValue("@noticeenddate", endDate)
                                 For p As Integer = 0 To piNames.Count - 1
                                     cmd.Parameters.AddWithValue("@pi" & p, piNames(p))
                                 Next
@@ -330,7 +330,7 @@ Public Class PI
 
             If RadioButton2.Checked = True Then
                 If RadioButton6.Checked = True Then
-                    If colCheckedd = True And colChecked = True Then
+                    If piChecked = True And colChecked = True Then
 
 
                         Using con As New SqlConnection(connectionString)
@@ -342,8 +342,8 @@ Public Class PI
                                     Queryy = Queryy & " where Account_Number not like '51%' order by PI_name"
                                 End If
                                 cmd.CommandText = Queryy
-                                cmd.Parameters.AddWithValue("@noticestartdate", (startDate))
-                                cmd.Parameters.AddWithValue("@noticeenddate", (endDate))
+                                cmd.Parameters.AddWithValue("@noticestartdate", startDate)
+                                cmd.Parameters.AddWithValue("@noticeenddate", endDate)
                                 For p As Integer = 0 To piNames.Count - 1
                                     cmd.Parameters.AddWithValue("@pi" & p, piNames(p))
                                 Next
@@ -361,7 +361,7 @@ Public Class PI
                     End If
                 End If
                 If RadioButton7.Checked = True Then
-                    If colCheckedd = True Then
+                    If piChecked = True Then
                         Dim q_extra As String = ""
                         If RadioButton3.Checked = True Then
                             q_extra = " and cd.Account_Number like '51%' "
@@ -376,21 +376,21 @@ Public Class PI
                             & " on dm.PI_Name = cd.PI_Name" _
                             & " and cd.Notice_Date between @noticestartdate and @noticeenddate " _
                             & q_extra _
-                            & " and cd.PI_Name in " + c_text _
+                            & " and cd.PI_Name in " + piList _
                             & " group by dm.NIH_Department,cd.PI_Name union" _
                             & " select cd.PI_Name,dm.NIH_Department ,sum(cd.Current_Action_Amount) as Current_Action_Amount, sum(cd.Direct_Cost) as Direct_Cost, sum(cd.Indirect_Direct_Cost) as Indirect_Direct_Cost from merged_data_table cd inner join NIH_Exception dm" _
                             & " on dm.PI_Name = cd.PI_Name" _
                             & " and dm.NIH_Department = cd.Department " _
                             & q_extra _
                             & " and Notice_Date between @noticestartdate and @noticeenddate" _
-                            & " and dm.PI_Name in " + c_text _
+                            & " and dm.PI_Name in " + piList _
                             & " group by dm.NIH_Department,cd.PI_Name"
 
                         Using con As New SqlConnection(connectionString)
                             Using cmd As SqlCommand = con.CreateCommand()
                                 cmd.CommandText = Queryy
-                                cmd.Parameters.AddWithValue("@noticestartdate", (startDate))
-                                cmd.Parameters.AddWithValue("@noticeenddate", (endDate))
+                                cmd.Parameters.AddWithValue("@noticestartdate", startDate)
+                                cmd.Parameters.AddWithValue("@noticeenddate", endDate)
                                 For p As Integer = 0 To piNames.Count - 1
                                     cmd.Parameters.AddWithValue("@pi" & p, piNames(p))
                                 Next
@@ -422,7 +422,6 @@ Public Class PI
         'Export Column names to excel
 
         With DataGridView1
-            Dim iColumnCount As Integer = DataGridView1.Columns.Count
             For Each dc As Object In DataGridView1.Columns
                 shXL.Cells(1, dc.Index + 1).Columns.AutoFit()
                 ' Headers use the grid column names, which for a bound DataTable are the query's
@@ -445,7 +444,7 @@ Public Class PI
                             ' Text format keeps Excel from reinterpreting the value, so leading
                             ' zeros in a code like 0051 are kept.
                             shXL.Cells(i + 1, j + 1).NumberFormat = "@"
-                            shXL.Cells(i + 1, j + 1).Value = If(strValue, "")
+                            shXL.Cells(i + 1, j + 1).Value = strValue
                         End If
                     ElseIf TypeOf (.Rows(i - 1).Cells(j).Value) Is Integer Then
                         ' The format is set before the value is written, so the integer is stored
