@@ -90,7 +90,7 @@ Public Class View_Department_Amount
                 Label2.Visible = False
                 ' The per-investigator query is the same on both sides of this test. Only the
                 ' totals below choose their view by the "Clinical Trials" suffix.
-                If ComboBox1.Text.ToString.EndsWith("Clinical Trials") = True Then
+                If ComboBox1.Text.EndsWith("Clinical Trials") = True Then
                     Using con1 As New SqlConnection(connectionString)
                         Using cmd1 As SqlCommand = con1.CreateCommand()
 
@@ -137,7 +137,7 @@ Public Class View_Department_Amount
                 Label2.Visible = True
                 ' The suffix test is case-sensitive. "Clinical Trials" sends the lookup to
                 ' GrantClinicalTotal and anything else to GrantnonClinicalTotal.
-                If ComboBox1.Text.ToString.EndsWith("Clinical Trials") = True Then
+                If ComboBox1.Text.EndsWith("Clinical Trials") = True Then
                     Using con2 As New SqlConnection(connectionString)
                         Using cmd2 As SqlCommand = con2.CreateCommand()
 
@@ -149,14 +149,14 @@ Public Class View_Department_Amount
                             cmd2.CommandType = CommandType.Text
                             Try
                                 con2.Open()
-                                Dim count2 As String = Convert.ToString(cmd2.ExecuteScalar())
-                                If count2 = "" Then
+                                Dim total As String = Convert.ToString(cmd2.ExecuteScalar())
+                                If total = "" Then
 
                                     ' 0D becomes the text "0", so an unmatched department shows 0
                                     ' instead of a blank.
                                     Label1.Text = 0D
                                 Else
-                                    Label1.Text = count2
+                                    Label1.Text = total
                                 End If
 
                             Catch ex As Exception
@@ -176,12 +176,12 @@ Public Class View_Department_Amount
                             cmd2.CommandType = CommandType.Text
                             Try
                                 con2.Open()
-                                Dim count2 As String = Convert.ToString(cmd2.ExecuteScalar())
-                                If count2 = "" Then
+                                Dim total As String = Convert.ToString(cmd2.ExecuteScalar())
+                                If total = "" Then
 
                                     Label1.Text = 0D
                                 Else
-                                    Label1.Text = count2
+                                    Label1.Text = total
                                 End If
 
                             Catch ex As Exception
@@ -202,7 +202,7 @@ Public Class View_Department_Amount
                 Button3.Visible = True
                 Label1.Visible = False
                 Label2.Visible = False
-                If ComboBox1.Text.ToString.EndsWith("Clinical Trials") = True Then
+                If ComboBox1.Text.EndsWith("Clinical Trials") = True Then
                     Using con1 As New SqlConnection(connectionString)
                         Using cmd1 As SqlCommand = con1.CreateCommand()
 
@@ -239,7 +239,7 @@ Public Class View_Department_Amount
                 Button3.Visible = False
                 Label1.Visible = True
                 Label2.Visible = True
-                If ComboBox1.Text.ToString.EndsWith("Clinical Trials") = True Then
+                If ComboBox1.Text.EndsWith("Clinical Trials") = True Then
                     Using con2 As New SqlConnection(connectionString)
                         Using cmd2 As SqlCommand = con2.CreateCommand()
 
@@ -250,12 +250,12 @@ Public Class View_Department_Amount
                             cmd2.CommandType = CommandType.Text
                             Try
                                 con2.Open()
-                                Dim count2 As String = Convert.ToString(cmd2.ExecuteScalar())
-                                If count2 = "" Then
+                                Dim total As String = Convert.ToString(cmd2.ExecuteScalar())
+                                If total = "" Then
 
                                     Label1.Text = 0D
                                 Else
-                                    Label1.Text = count2
+                                    Label1.Text = total
                                 End If
 
                             Catch ex As Exception
@@ -273,12 +273,12 @@ Public Class View_Department_Amount
                             cmd2.CommandType = CommandType.Text
                             Try
                                 con2.Open()
-                                Dim count2 As String = Convert.ToString(cmd2.ExecuteScalar())
-                                If count2 = "" Then
+                                Dim total As String = Convert.ToString(cmd2.ExecuteScalar())
+                                If total = "" Then
 
                                     Label1.Text = 0D
                                 Else
-                                    Label1.Text = count2
+                                    Label1.Text = total
                                 End If
 
                             Catch ex As Exception
@@ -320,11 +320,6 @@ Public Class View_Department_Amount
         'instantiate worsheet
         shXL = wbXl.ActiveSheet
 
-        Dim theDataGrid As DataGridView = DataGridView1
-
-        'get number of columns in gridview
-        Dim cn As Integer = DataGridView1.Columns.Count
-
         'add column headers to excel sheet
         For Each col In DataGridView1.Columns
             shXL.Cells(1, col.Index + 1).Columns.AutoFit()
@@ -335,22 +330,22 @@ Public Class View_Department_Amount
         Next
 
         'get the number of rows in gridview
-        Dim rc As Integer = theDataGrid.RowCount
+        Dim rc As Integer = DataGridView1.RowCount
 
         'loop for each row
         For r As Integer = 1 To rc
 
             'loop for each column
-            For c As Integer = 0 To theDataGrid.ColumnCount - 1
+            For c As Integer = 0 To DataGridView1.ColumnCount - 1
 
                 'if cell contains string type
-                If TypeOf (theDataGrid.Rows(r - 1).Cells(c).Value) Is String Then
+                If TypeOf (DataGridView1.Rows(r - 1).Cells(c).Value) Is String Then
 
                     'cast cell to string,
                     Dim content As String
                     ' Only String, Integer, Date and Decimal values get written. A cell holding
                     ' any other type, including DBNull, leaves its sheet cell empty.
-                    content = TryCast(theDataGrid.Rows(r - 1).Cells(c).Value, String)
+                    content = TryCast(DataGridView1.Rows(r - 1).Cells(c).Value, String)
 
                     'write cell content to the sheet
                     If content Is Nothing Then
@@ -363,7 +358,7 @@ Public Class View_Department_Amount
                         shXL.Cells(r + 1, c + 1).Value = content
                     End If
 
-                ElseIf TypeOf (theDataGrid.Rows(r - 1).Cells(c).Value) Is Integer Then
+                ElseIf TypeOf (DataGridView1.Rows(r - 1).Cells(c).Value) Is Integer Then
 
 
                     'store cell as string(text)
@@ -372,25 +367,25 @@ Public Class View_Department_Amount
                     Dim content As Integer
                     ' The text format is set before the value is written, so it already applies
                     ' when Excel receives the number.
-                    content = theDataGrid.Rows(r - 1).Cells(c).Value
+                    content = DataGridView1.Rows(r - 1).Cells(c).Value
 
                     'write cell content as string
                     shXL.Cells(r + 1, c + 1).Value = content
 
 
-                ElseIf TypeOf (theDataGrid.Rows(r - 1).Cells(c).Value) Is Date Then
+                ElseIf TypeOf (DataGridView1.Rows(r - 1).Cells(c).Value) Is Date Then
 
                     Dim content As Date
-                    content = theDataGrid.Rows(r - 1).Cells(c).Value
+                    content = DataGridView1.Rows(r - 1).Cells(c).Value
 
                     'write cell content
                     shXL.Cells(r + 1, c + 1).Value = content
 
 
-                ElseIf TypeOf (theDataGrid.Rows(r - 1).Cells(c).Value) Is Date Then
+                ElseIf TypeOf (DataGridView1.Rows(r - 1).Cells(c).Value) Is Date Then
 
                     Dim content As Date
-                    content = theDataGrid.Rows(r - 1).Cells(c).Value
+                    content = DataGridView1.Rows(r - 1).Cells(c).Value
 
                     'write cell content
                     shXL.Cells(r + 1, c + 1).Value = content
@@ -399,14 +394,14 @@ Public Class View_Department_Amount
                     shXL.Cells(r + 1, c + 1).Alignment = Left
 
 
-                ElseIf TypeOf (theDataGrid.Rows(r - 1).Cells(c).Value) Is Decimal Then
+                ElseIf TypeOf (DataGridView1.Rows(r - 1).Cells(c).Value) Is Decimal Then
                     'store cell as string(text)
                     shXL.Cells(r + 1, c + 1).NumberFormat = "@"
 
                     Dim content As Decimal
                     ' Action_Amount from SUM arrives here as Decimal, so this branch is the one
                     ' that writes every amount.
-                    content = theDataGrid.Rows(r - 1).Cells(c).Value
+                    content = DataGridView1.Rows(r - 1).Cells(c).Value
 
                     'write cell content as string
                     shXL.Cells(r + 1, c + 1).Value = content
