@@ -68,17 +68,14 @@ Public Class View_department_total
         shXL = wbXl.ActiveSheet
 
         With DataGridView1
-            Dim i As Integer = 0
-
             ' Variable for iterating the Grid Columns
-            Dim colIndex As Integer = DataGridView1.Columns.Count
+            Dim colIndex As Integer
 
             For Each col In DataGridView1.Columns        ' Trying to take the column dynamically
                 ' Bound columns take their Name from the query alias. Row 1 holds these headers,
                 ' so data starts at row rwIndex + 1 because Excel counts from 1.
                 shXL.Cells(1, col.Index + 1).Value = col.Name.ToString()     ' Taking values to Excel Application
                 shXL.Cells(1, col.Index + 1).Font.Bold = True
-                i = i + 1
             Next
 
             ' Starting the Export to Excel.
@@ -128,7 +125,7 @@ Public Class View_department_total
 
 
             ' Variable for iterating the Grid Columns
-            Dim colIndex As Integer = DataGridView2.Columns.Count
+            Dim colIndex As Integer
 
 
             For Each colu In DataGridView2.Columns
@@ -153,8 +150,8 @@ Public Class View_department_total
 
                     If TypeOf .Rows(rwIndex - 1).Cells(colIndex).Value Is Int32 Then
                         shXL.Cells(rwIndex + 1, colIndex + 1).NumberFormat = "@"
-                        Dim productId As Integer = .Rows(rwIndex - 1).Cells(colIndex).Value
-                        shXL.Cells(rwIndex + 1, colIndex + 1).Value = productId
+                        Dim intValue As Integer = .Rows(rwIndex - 1).Cells(colIndex).Value
+                        shXL.Cells(rwIndex + 1, colIndex + 1).Value = intValue
                     End If
 
 
@@ -236,24 +233,22 @@ Public Class View_department_total
             Chart1.Visible = True
             Button6.Visible = True
             Button3.Visible = True
-            Dim dtGrid As DataGridView = DataGridView1
-            Dim _ColumnCount As Integer = DataGridView1.Columns.Count
 
 
             ' Display the total of each column
             Dim G1total As Decimal = 0
             ' AllowUserToAddRows is False, so RowCount holds only data rows and no placeholder row
             ' reaches the chart.
-            For g As Integer = 1 To dtGrid.RowCount
+            For g As Integer = 1 To DataGridView1.RowCount
                 ' TryCast yields Nothing for a DBNull department.
-                Dim Grant_Department As String = TryCast(dtGrid.Rows(g - 1).Cells(0).Value, String)
+                Dim Department As String = TryCast(DataGridView1.Rows(g - 1).Cells(0).Value, String)
                 ' Total arrives as text, since CONVERT style 1 renders money with grouping and two
                 ' decimals, e.g. 1234567.891 becomes "1,234,567.89". This line depends on that
                 ' string converting back to Decimal.
-                Dim Amount As Decimal = dtGrid.Rows(g - 1).Cells(1).Value
+                Dim Amount As Decimal = DataGridView1.Rows(g - 1).Cells(1).Value
 
                 G1total += Amount
-                Chart1.Series("Amount").Points.AddXY(Grant_Department, Amount)
+                Chart1.Series("Amount").Points.AddXY(Department, Amount)
             Next
 
             ' #VALX and #VALY are chart keywords. {C} formats the amount as currency in the
