@@ -94,7 +94,6 @@ Public Class View_monthly_report
         shXL = wbXl.ActiveSheet
 
         With DataGridView1
-            Dim iColCount As Integer = .Columns.Count
             For Each dc As Object In .Columns
                 shXL.Cells(1, dc.Index + 1).Columns.AutoFit
                 shXL.Cells(1, dc.Index + 1).Value = dc.Name.ToString()
@@ -112,7 +111,7 @@ Public Class View_monthly_report
                             ' The text format is set before the value so that Excel keeps a period
                             ' such as "July-2014" as text instead of turning it into a date.
                             shXL.Cells(i + 1, j + 1).NumberFormat = "@"
-                            shXL.Cells(i + 1, j + 1).Value = "" & StringData & ""
+                            shXL.Cells(i + 1, j + 1).Value = StringData
                         End If
 
                     ElseIf TypeOf .Rows(i - 1).Cells(j).Value Is Integer Then
@@ -181,50 +180,43 @@ Public Class View_monthly_report
 
         Dim sum As Decimal = 0
         With DataGridView1
-            Dim iColCount As Integer = .Columns.Count
             For i = 1 To .RowCount
-                Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
-                Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                sum = sum + qn
+                Dim period As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
+                Dim amount As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
+                sum = sum + amount
                 ' The X label is the first three letters of the period, for example "July-2014"
                 ' gives "Jul". This throws if a row has fewer than three characters or a null
                 ' period.
-                Chart1.Series("FY15").Points.AddXY(St.Substring(0, 3), qn)
+                Chart1.Series("FY15").Points.AddXY(period.Substring(0, 3), amount)
 
             Next
             ' #VALY{C} shows the point's Y value in currency format.
-            Chart1.Series("FY15").ToolTip = ("Amount = #VALY{C}")
+            Chart1.Series("FY15").ToolTip = "Amount = #VALY{C}"
         End With
 
         With DataGridView2
-            Dim iColCount As Integer = .Columns.Count
-            Dim sum2 As Integer = 0
             For i = 1 To .RowCount
-                Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
-                Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                sum = sum + qn
+                Dim amount As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
+                sum = sum + amount
                 ' FY16 points get empty labels and line up with the FY15 month labels by position
                 ' only. That alignment holds only while both years return the same months in the
                 ' same order.
-                Chart1.Series("FY16").Points.AddXY("", qn)
+                Chart1.Series("FY16").Points.AddXY("", amount)
 
             Next
-            Chart1.Series("FY16").ToolTip = ("Amount = #VALY{C}")
+            Chart1.Series("FY16").ToolTip = "Amount = #VALY{C}"
 
         End With
 
         With DataGridView3
-            Dim iColCount As Integer = .Columns.Count
-            Dim sum3 As Integer = 0
             For i = 1 To .RowCount
-                Dim St As String = TryCast(.Rows(i - 1).Cells(0).Value, String)
-                Dim qn As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
-                sum = sum + qn
+                Dim amount As Decimal = CDec(.Rows(i - 1).Cells(1).Value)
+                sum = sum + amount
                 ' FY14 points line up with FY15 by position, in the same way as FY16.
-                Chart1.Series("FY14").Points.AddXY("", qn)
+                Chart1.Series("FY14").Points.AddXY("", amount)
 
             Next
-            Chart1.Series("FY14").ToolTip = ("Amount = #VALY{C}")
+            Chart1.Series("FY14").ToolTip = "Amount = #VALY{C}"
         End With
 
 
@@ -263,7 +255,6 @@ Public Class View_monthly_report
         shXL = wbXl.ActiveSheet
 
         With DataGridView2
-            Dim iColCount As Integer = .Columns.Count
             For Each dc As Object In .Columns
                 shXL.Cells(1, dc.Index + 1).Columns.AutoFit
                 shXL.Cells(1, dc.Index + 1).Value = dc.Name.ToString()
@@ -279,7 +270,7 @@ Public Class View_monthly_report
                             shXL.Cells(i + 1, j + 1).Value = " "
                         Else
                             shXL.Cells(i + 1, j + 1).NumberFormat = "@"
-                            shXL.Cells(i + 1, j + 1).Value = "" & StringData & ""
+                            shXL.Cells(i + 1, j + 1).Value = StringData
                         End If
 
                     ElseIf TypeOf .Rows(i - 1).Cells(j).Value Is Integer Then
@@ -335,7 +326,6 @@ Public Class View_monthly_report
         shXL = wbXl.ActiveSheet
 
         With DataGridView3
-            Dim iColCount As Integer = .Columns.Count
             For Each dc As Object In .Columns
                 shXL.Cells(1, dc.Index + 1).Columns.AutoFit
                 shXL.Cells(1, dc.Index + 1).Value = dc.Name.ToString()
@@ -351,7 +341,7 @@ Public Class View_monthly_report
                             shXL.Cells(i + 1, j + 1).Value = " "
                         Else
                             shXL.Cells(i + 1, j + 1).NumberFormat = "@"
-                            shXL.Cells(i + 1, j + 1).Value = "" & StringData & ""
+                            shXL.Cells(i + 1, j + 1).Value = StringData
                         End If
 
                     ElseIf TypeOf .Rows(i - 1).Cells(j).Value Is Integer Then
