@@ -35,7 +35,7 @@ Public Class View_monthly_total
         Label8.Visible = True
         ' CONVERT style 1 on money gives text with thousands separators and two decimals, so
         ' 1234567.5 shows as "1,234,567.50". The result is a string, not a number.
-        Queryy1 = ("SELECT CONVERT(varchar, CAST(SUM(Current_Action_Amount) AS money), 1) FROM CleanDataView where Notice_Date between @noticestartdate and @noticeenddate")
+        Queryy1 = "SELECT CONVERT(varchar, CAST(SUM(Current_Action_Amount) AS money), 1) FROM CleanDataView where Notice_Date between @noticestartdate and @noticeenddate"
 
         ''''IF SELECTED ALL DEPARTMENTS 
         If (RadioButton1.Checked = True) Then
@@ -49,10 +49,10 @@ Public Class View_monthly_total
             DataGridView1.Visible = True
             Button3.Visible = True
             Dim depart_values As New List(Of String)
-            Dim index_var = 0
+            Dim deptChecked = 0
             Dim selecteditems As String = "("
             For Each item In CheckedListBox1.CheckedItems
-                index_var = 1
+                deptChecked = 1
                 If (item.ToString.IndexOf("'") > 0) Then
                     MsgBox(item.ToString)
                 End If
@@ -64,9 +64,9 @@ Public Class View_monthly_total
 
             Next
 
-            ' With nothing checked, index_var stays 0, no "in ()" clause is built, and the grid
+            ' With nothing checked, deptChecked stays 0, no "in ()" clause is built, and the grid
             ' keeps its previous data.
-            If (index_var = 1) Then
+            If (deptChecked = 1) Then
                 ' Trims the trailing ", ". Three checked items give "(@depart0, @depart1,
                 ' @depart2", and the closing ")" is added next.
                 selecteditems = selecteditems.Substring(0, selecteditems.LastIndexOf(","))
