@@ -24,8 +24,6 @@ Public Class search
         connection.Open()
 
         Dim command As New SqlCommand("select distinct PI_Name from Almost_PI_Department_mapping", connection)
-        Dim ds As New DataSet()
-        Dim da As New SqlDataAdapter(command)
         Dim items As New List(Of String)
         Dim col As New AutoCompleteStringCollection
         Try
@@ -51,8 +49,6 @@ Public Class search
         TextBox1.AutoCompleteSource = AutoCompleteSource.CustomSource
 
         Dim command1 As New SqlCommand("select distinct Sponsor_Award_Number from merged_data_table", connection)
-        Dim ds1 As New DataSet()
-        Dim da1 As New SqlDataAdapter(command1)
         Dim items1 As New List(Of String)
         Dim col1 As New AutoCompleteStringCollection
         Try
@@ -71,8 +67,6 @@ Public Class search
         TextBox2.AutoCompleteSource = AutoCompleteSource.CustomSource
 
         Dim command2 As New SqlCommand("select distinct Sponsor_Type from merged_data_table", connection)
-        Dim ds2 As New DataSet()
-        Dim da2 As New SqlDataAdapter(command2)
         Dim items2 As New List(Of String)
         Dim col2 As New AutoCompleteStringCollection
         Try
@@ -185,8 +179,6 @@ Public Class search
 
         With DataGridView1
             'To Add Column Headers.
-            Dim clnindex As Integer = DataGridView1.Columns.Count
-
             For Each clmn As Object In DataGridView1.Columns
 
                 shXL.Cells(1, clmn.Index + 1).columns.autofit
